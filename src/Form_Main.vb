@@ -29,9 +29,9 @@ Public Class Form_Main
 
             ' Remove folder from full file names and add remaining file name to ListBox_FilesToRename in a sorted manner
             folder = OpenFileDialog1.FileNames(0)
-            ' The folder keeps its trailing backslash. All selected files are taken to share this
-            ' folder, so only the bare names are listed.
-            folder = folder.Substring(0, folder.LastIndexOf("\") + 1)
+            ' The folder keeps its trailing directory separator. All selected files are taken to share
+            ' this folder, so only the bare names are listed.
+            folder = folder.Substring(0, folder.LastIndexOf(IO.Path.DirectorySeparatorChar) + 1)
             Dim txtLength As Integer = folder.Length
             For Each fileName As String In OpenFileDialog1.FileNames()
                 ' The list box is sorted, so files are numbered in alphabetical order, not in the
@@ -440,7 +440,7 @@ Public Class Form_Main
         ' can differ from the arrays, and Undo relies only on the arrays.
         For Each fileName As String In newFileNames
             If fileName IsNot Nothing Then
-                ListBox_FilesToRename.Items.Add(fileName.Substring(fileName.LastIndexOf("\") + 1))
+                ListBox_FilesToRename.Items.Add(fileName.Substring(fileName.LastIndexOf(IO.Path.DirectorySeparatorChar) + 1))
             End If
         Next
 

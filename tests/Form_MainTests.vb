@@ -55,6 +55,37 @@ Public Class Form_MainTests
         Return answered
     End Function
 
+    Private Shared Function Controls(Of T As Control)(parent As Control) As IEnumerable(Of T)
+        Return parent.Controls.Cast(Of Control)().SelectMany(Function(c) If(TypeOf c Is T, {CType(c, T)}, {}).Concat(Controls(Of T)(c)))
+    End Function
+
+    <Fact>
+    Public Sub SelectListsBareNames()
+        For Each name As String In {"c.txt", "b.txt", "a.txt"}
+            IO.File.WriteAllText(dir + name, name)
+        Next
+        form.OpenFileDialog1.InitialDirectory = dir
+        ' Mono's dialog is a managed form; a timer ticks inside its modal loop and chooses the files.
+        Dim timer As New Timer With {.Interval = 200}
+        AddHandler timer.Tick,
+            Sub()
+                Dim dialog As Form = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.GetType().Name = "DialogForm")
+                Dim files As ListView = If(dialog Is Nothing, Nothing, Controls(Of ListView)(dialog).FirstOrDefault())
+                If files Is Nothing OrElse files.Items.Count < 3 Then Return
+                timer.Stop()
+                For Each item As ListViewItem In files.Items
+                    item.Selected = (item.Text <> "b.txt")
+                Next
+                Controls(Of Button)(dialog).First(Function(b) b.Text.Replace("&", "") = "Open").PerformClick()
+            End Sub
+        timer.Start()
+        form.Button_Select.PerformClick()
+
+        Assert.Equal({"a.txt", "c.txt"}, Listed())
+        Assert.Equal("2", form.Label_NumberOfFilesToRenameValue.Text)
+        Assert.True(form.Button_Remove.Enabled)
+    End Sub
+
     <Fact>
     Public Sub RenameByPattern()
         List("b.txt", "a.txt", "c.txt")
@@ -63,6 +94,7 @@ Public Class Form_MainTests
 
         Assert.Equal(0, WaitForWorker())
         Assert.Equal({"img_001_a.txt:a.txt", "img_003_b.txt:b.txt", "img_005_c.txt:c.txt"}, Folder())
+        Assert.Equal({"img_001_a.txt", "img_003_b.txt", "img_005_c.txt"}, Listed())
         Assert.Equal("Finished. Ready.", form.ToolStripStatusLabel1.Text)
     End Sub
 End Class

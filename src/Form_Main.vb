@@ -158,7 +158,7 @@ Public Class Form_Main
 #Region "BackgroundWorker"
     Private Sub BackgroundWorker1_DoWork(ByVal sender As Object, ByVal e As DoWorkEventArgs) Handles BackgroundWorker1.DoWork
         If (undo) Then
-            ToolStripStatusLabel1.Text = "Undoing."
+            Me.Invoke(Sub() ToolStripStatusLabel1.Text = "Undoing.")
 
             Dim numOfFiles As Integer = oldFileNames.Length
             Dim newOldFileNames(numOfFiles - 1) As String
@@ -215,28 +215,28 @@ Public Class Form_Main
 
             undo = False
         Else
-            ToolStripStatusLabel1.Text = "Renaming."
+            Me.Invoke(Sub() ToolStripStatusLabel1.Text = "Renaming.")
 
             ' Entries the loop does not reach before a cancel stay Nothing. RunWorkerCompleted
             ' skips them, so those files drop out of the list.
-            Dim numOfFiles As Integer = ListBox_FilesToRename.Items.Count
+            Dim numOfFiles As Integer = Me.Invoke(Function() ListBox_FilesToRename.Items.Count)
             oldFileNames = New String(numOfFiles - 1) {}
             newFileNames = New String(numOfFiles - 1) {}
             renamingWasSuccessful = New Boolean(numOfFiles - 1) {}
 
-            If (RadioButton_Rename.Checked) Then
+            If (Me.Invoke(Function() RadioButton_Rename.Checked)) Then
                 Dim currentNumber As Integer = 0
                 Dim backup As Integer = currentNumber
                 Dim i As Integer = 0
                 While ((i < numOfFiles) AndAlso (Not BackgroundWorker1.CancellationPending))
-                    Dim oldName As String = ListBox_FilesToRename.Items(i)
+                    Dim oldName As String = Me.Invoke(Function() ListBox_FilesToRename.Items(i))
                     Dim oldFileName As String = folder + oldName
                     Dim numberlessNewName As String = ""
 
                     Dim retry As Boolean = False
 
                     Try
-                        Dim currentFileName As String = TextBox_Rename.Text
+                        Dim currentFileName As String = Me.Invoke(Function() TextBox_Rename.Text)
 
                         Dim openBrace2 As Integer = currentFileName.IndexOf("<")
                         Dim endIndex2 As Integer
@@ -392,11 +392,11 @@ Public Class Form_Main
                 Dim i As Integer = 0
 
                 While ((i < numOfFiles) AndAlso (Not BackgroundWorker1.CancellationPending))
-                    Dim oldName As String = ListBox_FilesToRename.Items(i)
+                    Dim oldName As String = Me.Invoke(Function() ListBox_FilesToRename.Items(i))
                     Dim oldFileName As String = folder + oldName
                     ' String.Replace is case-sensitive and replaces every occurrence, including
                     ' any inside the extension.
-                    Dim fileName As String = folder + oldName.Replace(TextBox_Replace.Text, TextBox_With.Text)
+                    Dim fileName As String = folder + oldName.Replace(Me.Invoke(Function() TextBox_Replace.Text), Me.Invoke(Function() TextBox_With.Text))
 
                     Dim retry As Boolean = False
 

@@ -9,6 +9,8 @@ Public Class Form_MainTests
 
     Public Sub New()
         IO.Directory.CreateDirectory(dir)
+        ' As under a debugger on Windows, a control touched from the worker's thread throws.
+        Control.CheckForIllegalCrossThreadCalls = True
         form.Show()
         Application.DoEvents()
     End Sub
@@ -86,6 +88,16 @@ Public Class Form_MainTests
         form.TextBox_Rename.Text = pattern
         form.Button_Start.PerformClick()
         Assert.Equal(0, WaitForWorker())
+    End Sub
+
+    ' Renames a, b and c by "f<c1>.txt" while f2.txt is taken. Mono's error box, opened on the
+    ' worker's thread, disables the main window from there, so the cross-thread check is off.
+    Private Sub StartWithSecondNameTaken()
+        Control.CheckForIllegalCrossThreadCalls = False
+        List("a.txt", "b.txt", "c.txt")
+        IO.File.WriteAllText(dir + "f2.txt", "f2.txt")
+        form.TextBox_Rename.Text = "f<c1>.txt"
+        form.Button_Start.PerformClick()
     End Sub
 
     <Fact>
@@ -204,10 +216,7 @@ Public Class Form_MainTests
 
     <Fact>
     Public Sub FailedFileKeepsItsNameAndLeavesAGap()
-        List("a.txt", "b.txt", "c.txt")
-        IO.File.WriteAllText(dir + "f2.txt", "f2.txt")
-        form.TextBox_Rename.Text = "f<c1>.txt"
-        form.Button_Start.PerformClick()
+        StartWithSecondNameTaken()
         Assert.Equal(1, WaitForWorker())
         Assert.Equal({"b.txt", "f1.txt", "f3.txt"}, Listed())
         Assert.Equal({"b.txt:b.txt", "f1.txt:a.txt", "f2.txt:f2.txt", "f3.txt:c.txt"}, Folder())
@@ -220,10 +229,7 @@ Public Class Form_MainTests
 
     <Fact>
     Public Sub RetryGivesTheFileTheSameNumber()
-        List("a.txt", "b.txt", "c.txt")
-        IO.File.WriteAllText(dir + "f2.txt", "f2.txt")
-        form.TextBox_Rename.Text = "f<c1>.txt"
-        form.Button_Start.PerformClick()
+        StartWithSecondNameTaken()
         Assert.Equal(1, WaitForWorker(Function()
                                           IO.File.Delete(dir + "f2.txt")
                                           Return "Yes"

@@ -207,6 +207,12 @@ Public Class Form_Main
                 BackgroundWorker1.ReportProgress(i * 100 / numOfFiles)
             End While
 
+            ' Entries the loop did not reach before a cancel keep their previous state, so those
+            ' files stay listed and a further Undo still moves them back.
+            Array.Copy(oldFileNames, i, newOldFileNames, i, numOfFiles - i)
+            Array.Copy(newFileNames, i, newNewFileNames, i, numOfFiles - i)
+            Array.Copy(renamingWasSuccessful, i, newRenamingWasSuccessful, i, numOfFiles - i)
+
             ' The results are stored as the new state, so a second Undo repeats the original
             ' rename for the files that were moved back.
             oldFileNames = newOldFileNames

@@ -244,21 +244,21 @@ Public Class Form_Main
                     Try
                         Dim currentFileName As String = Me.Invoke(Function() TextBox_Rename.Text)
 
-                        Dim openBrace2 As Integer = currentFileName.IndexOf("<")
-                        Dim endIndex2 As Integer
+                        Dim openBrace As Integer = currentFileName.IndexOf("<")
+                        Dim endIndex As Integer
                         Dim length As Integer
 
-                        Do Until (openBrace2 < 0)
+                        Do Until (openBrace < 0)
 
                             ' The first '>' in the remaining text closes the tag. If there is
                             ' none, closeBrace is -1, the Substring length goes negative and
                             ' throws, and the file is reported as failed.
                             Dim closeBrace As Integer = currentFileName.IndexOf(">")
-                            endIndex2 = closeBrace + 1
-                            numberlessNewName += currentFileName.Substring(0, openBrace2)
-                            length = endIndex2 - openBrace2
+                            endIndex = closeBrace + 1
+                            numberlessNewName += currentFileName.Substring(0, openBrace)
+                            length = endIndex - openBrace
 
-                            Dim innerTag As String = currentFileName.Substring(openBrace2, length)
+                            Dim innerTag As String = currentFileName.Substring(openBrace, length)
 
                             ' Only 'c' (counter) and 'i' (slice of the old name) are tags. Any
                             ' other tag, including "<>", is dropped from the new name.
@@ -353,8 +353,8 @@ Public Class Form_Main
                                     End If
                             End Select
 
-                            currentFileName = currentFileName.Substring(endIndex2)
-                            openBrace2 = currentFileName.IndexOf("<")
+                            currentFileName = currentFileName.Substring(endIndex)
+                            openBrace = currentFileName.IndexOf("<")
                         Loop
 
                         ' Text after the last tag is copied literally. The old extension is not

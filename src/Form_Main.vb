@@ -242,9 +242,9 @@ Public Class Form_Main
                     Dim retry As Boolean = False
 
                     Try
-                        Dim currentFileName As String = Me.Invoke(Function() TextBox_Rename.Text)
+                        Dim remainingPattern As String = Me.Invoke(Function() TextBox_Rename.Text)
 
-                        Dim openBrace As Integer = currentFileName.IndexOf("<")
+                        Dim openBrace As Integer = remainingPattern.IndexOf("<")
                         Dim endIndex As Integer
                         Dim length As Integer
 
@@ -253,12 +253,12 @@ Public Class Form_Main
                             ' The first '>' in the remaining text closes the tag. If there is
                             ' none, closeBrace is -1, the Substring length goes negative and
                             ' throws, and the file is reported as failed.
-                            Dim closeBrace As Integer = currentFileName.IndexOf(">")
+                            Dim closeBrace As Integer = remainingPattern.IndexOf(">")
                             endIndex = closeBrace + 1
-                            numberlessNewName += currentFileName.Substring(0, openBrace)
+                            numberlessNewName += remainingPattern.Substring(0, openBrace)
                             length = endIndex - openBrace
 
-                            Dim innerTag As String = currentFileName.Substring(openBrace, length)
+                            Dim innerTag As String = remainingPattern.Substring(openBrace, length)
 
                             ' Only 'c' (counter) and 'i' (slice of the old name) are tags. Any
                             ' other tag, including "<>", is dropped from the new name.
@@ -353,13 +353,13 @@ Public Class Form_Main
                                     End If
                             End Select
 
-                            currentFileName = currentFileName.Substring(endIndex)
-                            openBrace = currentFileName.IndexOf("<")
+                            remainingPattern = remainingPattern.Substring(endIndex)
+                            openBrace = remainingPattern.IndexOf("<")
                         Loop
 
                         ' Text after the last tag is copied literally. The old extension is not
                         ' kept unless the pattern spells it out or slices it with an i-tag.
-                        numberlessNewName += currentFileName
+                        numberlessNewName += remainingPattern
 
                         Dim fileName As String = folder + numberlessNewName
 

@@ -237,7 +237,7 @@ Public Class Form_Main
                 While ((i < numOfFiles) AndAlso (Not BackgroundWorker1.CancellationPending))
                     Dim oldName As String = Me.Invoke(Function() ListBox_FilesToRename.Items(i))
                     Dim oldFileName As String = folder + oldName
-                    Dim numberlessNewName As String = ""
+                    Dim newName As String = ""
 
                     Dim retry As Boolean = False
 
@@ -255,7 +255,7 @@ Public Class Form_Main
                             ' throws, and the file is reported as failed.
                             Dim closeBrace As Integer = remainingPattern.IndexOf(">")
                             endIndex = closeBrace + 1
-                            numberlessNewName += remainingPattern.Substring(0, openBrace)
+                            newName += remainingPattern.Substring(0, openBrace)
                             length = endIndex - openBrace
 
                             Dim innerTag As String = remainingPattern.Substring(openBrace, length)
@@ -297,7 +297,7 @@ Public Class Form_Main
                                             ' PadLeft only widens the number. With 3 digits, 7
                                             ' becomes "007", but 1234 stays "1234".
                                             current = current.PadLeft(digits, "0"c)
-                                            numberlessNewName += current
+                                            newName += current
                                         Else
                                             Dim digitsText As String = innerTag.Substring(2, commaIndex1 - 2)
                                             Dim startText As String = innerTag.Substring(afterComma1, innerTag.Length - 1 - afterComma1)
@@ -313,7 +313,7 @@ Public Class Form_Main
 
                                             Dim current As String = currentNumber
                                             current = current.PadLeft(digits, "0"c)
-                                            numberlessNewName += current
+                                            newName += current
                                         End If
                                     Else
                                         ' "<cD>" has no start, so it counts up from the previous
@@ -326,7 +326,7 @@ Public Class Form_Main
 
                                         Dim current As String = currentNumber
                                         current = current.PadLeft(digits, "0"c)
-                                        numberlessNewName += current
+                                        newName += current
                                     End If
 
                                 Case "i"c 'Take substring of original file name
@@ -343,13 +343,13 @@ Public Class Form_Main
                                         ' Indices are zero-based into the bare name, extension
                                         ' included. An out-of-range slice throws and counts as a
                                         ' failure.
-                                        numberlessNewName += oldName.Substring(startIndex, substringLength)
+                                        newName += oldName.Substring(startIndex, substringLength)
                                     Else
                                         Dim startIndexText As String = innerTag.Substring(2, innerTag.Length - 3)
 
                                         Dim startIndex As Integer = startIndexText
 
-                                        numberlessNewName += oldName.Substring(startIndex)
+                                        newName += oldName.Substring(startIndex)
                                     End If
                             End Select
 
@@ -359,9 +359,9 @@ Public Class Form_Main
 
                         ' Text after the last tag is copied literally. The old extension is not
                         ' kept unless the pattern spells it out or slices it with an i-tag.
-                        numberlessNewName += remainingPattern
+                        newName += remainingPattern
 
-                        Dim fileName As String = folder + numberlessNewName
+                        Dim fileName As String = folder + newName
 
                         ' File.Move throws if the target already exists, so two files that produce
                         ' the same name make the second one fail instead of being overwritten.
@@ -377,7 +377,7 @@ Public Class Form_Main
                         renamingWasSuccessful(i) = False
 
                         retry = MessageBox.Show("An error occurred when trying to rename:" + vbNewLine + oldFileName + vbNewLine _
-                                                + "The (maybe not yet completely parsed) new file name was:" + vbNewLine + folder + numberlessNewName _
+                                                + "The (maybe not yet completely parsed) new file name was:" + vbNewLine + folder + newName _
                                                 + vbNewLine + "Windows threw this exception:" + vbNewLine + ex.Message _
                                                 + vbNewLine + "Retry?", Me.Text + " - Error", MessageBoxButtons.YesNo, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1) = DialogResult.Yes
                     End Try

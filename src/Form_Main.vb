@@ -8,7 +8,7 @@ Public Class Form_Main
     ''' set also forbids them for plain find-and-replace text.
     ''' </summary>
     Private Shared disallowedCharacters As Char() = {"\"c, "/"c, ":"c, "*"c, "?"c, """"c, "|"c}
-    Private Shared disallowedCharacters2 As Char() = {"\"c, "/"c, ":"c, "*"c, "?"c, """"c, "|"c, "<"c, ">"c}
+    Private Shared disallowedReplaceCharacters As Char() = {"\"c, "/"c, ":"c, "*"c, "?"c, """"c, "|"c, "<"c, ">"c}
 #End Region
 
 #Region "Member Variables"
@@ -128,7 +128,7 @@ Public Class Form_Main
         End If
 
         Dim validFrom As Boolean
-        If (TextBox_Replace.Text = "" OrElse TextBox_Replace.Text.IndexOfAny(disallowedCharacters2) <> -1) Then
+        If (TextBox_Replace.Text = "" OrElse TextBox_Replace.Text.IndexOfAny(disallowedReplaceCharacters) <> -1) Then
             validFrom = False
         Else
             validFrom = True
@@ -136,7 +136,7 @@ Public Class Form_Main
 
         ' An empty replacement is allowed and deletes the found text, but the find text must not
         ' be empty.
-        Dim validTo As Boolean = (TextBox_With.Text.IndexOfAny(disallowedCharacters2) = -1)
+        Dim validTo As Boolean = (TextBox_With.Text.IndexOfAny(disallowedReplaceCharacters) = -1)
 
         GroupBox_FilesToRename.Enabled = Not working
         Button_Remove.Enabled = filesToRename

@@ -32,11 +32,11 @@ Public Class Form_Main
             ' The folder keeps its trailing directory separator. All selected files are taken to share
             ' this folder, so only the bare names are listed.
             folder = folder.Substring(0, folder.LastIndexOf(IO.Path.DirectorySeparatorChar) + 1)
-            Dim txtLength As Integer = folder.Length
+            Dim folderLength As Integer = folder.Length
             For Each fileName As String In OpenFileDialog1.FileNames()
                 ' The list box is sorted, so files are numbered in alphabetical order, not in the
                 ' order they were selected.
-                ListBox_FilesToRename.Items.Add(fileName.Substring(txtLength))
+                ListBox_FilesToRename.Items.Add(fileName.Substring(folderLength))
             Next
 
             ' Update summary and configure controls
